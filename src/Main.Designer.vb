@@ -25,6 +25,8 @@ Partial Class Main
         Me.btnSetPCMail = New System.Windows.Forms.Button
         Me.btnATMFile = New System.Windows.Forms.Button
         Me.btnCopyRight = New System.Windows.Forms.Button
+        Me.btnMailCheck = New System.Windows.Forms.Button
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'btnSetPCMail
@@ -54,11 +56,26 @@ Partial Class Main
         Me.btnCopyRight.Text = "制作・著作"
         Me.btnCopyRight.UseVisualStyleBackColor = True
         '
+        'btnMailCheck
+        '
+        Me.btnMailCheck.Location = New System.Drawing.Point(40, 161)
+        Me.btnMailCheck.Name = "btnMailCheck"
+        Me.btnMailCheck.Size = New System.Drawing.Size(200, 37)
+        Me.btnMailCheck.TabIndex = 3
+        Me.btnMailCheck.Text = "メールチェック"
+        Me.btnMailCheck.UseVisualStyleBackColor = True
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 60000
+        '
         'Main
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(280, 171)
+        Me.ClientSize = New System.Drawing.Size(280, 218)
+        Me.Controls.Add(Me.btnMailCheck)
         Me.Controls.Add(Me.btnCopyRight)
         Me.Controls.Add(Me.btnATMFile)
         Me.Controls.Add(Me.btnSetPCMail)
@@ -75,4 +92,6 @@ Partial Class Main
     Friend WithEvents btnSetPCMail As System.Windows.Forms.Button
     Friend WithEvents btnATMFile As System.Windows.Forms.Button
     Friend WithEvents btnCopyRight As System.Windows.Forms.Button
+    Friend WithEvents btnMailCheck As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
 End Class
