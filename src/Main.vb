@@ -121,7 +121,7 @@ Public Class Main
 
     '添付ファイルを SAVE フォルダーに保存
     Private Sub SaveAttachments(ByVal mFrom As String, ByVal clsMail As MailLib.Mail)
-        Dim folder As String = Path.Combine(Application.StartupPath, "SAVE")
+        Dim folder As String = Path.Combine(My.Application.Info.DirectoryPath, "SAVE")
 
         If clsMail.Attachments.Count = 0 Then
             send_Error(mFrom, 2)

@@ -2,8 +2,8 @@ Imports System.IO
 
 Module mCommon
     '添付ファイルリスト、操作方法ファイル
-    Public ATMLIST As String = Path.Combine(Application.StartupPath, "ATMLIST.txt")
-    Public HelpFile As String = Path.Combine(Application.StartupPath, "HELP.txt")
+    Public ATMLIST As String = Path.Combine(My.Application.Info.DirectoryPath, "ATMLIST.txt")
+    Public HelpFile As String = Path.Combine(My.Application.Info.DirectoryPath, "HELP.txt")
 
     'パソコンメール設定
     Public myMailAddress As String
