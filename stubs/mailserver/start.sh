@@ -13,7 +13,7 @@ while pgrep -x 'smtpd|dovecot' > /dev/null; do sleep 0.2; done
 mkdir -p $data
 cp "$here/users" $data/users
 # OpenSMTPD takes only system users as recipients unless this table maps them.
-cut -d: -f1 "$here/users" | sed 's/$/ mail/' > $data/vusers
+grep -v '^#' "$here/users" | cut -d: -f1 | sed 's/$/ mail/' > $data/vusers
 chown mail:mail $data
 
 dovecot -c "$here/dovecot.conf"
