@@ -46,22 +46,24 @@ Module mCommon
     '添付ファイルリストを番号付きで (n:ファイル名)
     Public Function getFLIST() As String
         Dim list As String = ""
-        Dim i As Integer
-        If File.Exists(ATMLIST) Then
-            For Each strLine As String In File.ReadAllLines(ATMLIST)
-                i += 1
-                list &= i & ":" & strLine & Environment.NewLine
-            Next
-        End If
+        Dim lines() As String = ReadATMLIST()
+        For i As Integer = 1 To lines.Length
+            list &= i & ":" & lines(i - 1) & Environment.NewLine
+        Next
         Return list
     End Function
 
     '要求番号の添付ファイル、無ければ Nothing
     Public Function GetAttachmentFile_from_REQ(ByVal n As Integer) As String
-        If Not File.Exists(ATMLIST) Then Return Nothing
-        Dim lines() As String = File.ReadAllLines(ATMLIST)
+        Dim lines() As String = ReadATMLIST()
         If n < 1 Or n > lines.Length Then Return Nothing
         If Not File.Exists(lines(n - 1)) Then Return Nothing
         Return lines(n - 1)
+    End Function
+
+    '添付ファイルリストの行、無ければ空
+    Private Function ReadATMLIST() As String()
+        If Not File.Exists(ATMLIST) Then Return New String() {}
+        Return File.ReadAllLines(ATMLIST)
     End Function
 End Module

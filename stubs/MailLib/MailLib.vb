@@ -60,14 +60,12 @@ Public Class Smtp
         msg.Subject = mail.Subject
 
         Dim body As New BodyBuilder With {.TextBody = mail.Body}
-        If mail.Attachments IsNot Nothing Then
-            For Each att As Attachment In mail.Attachments
-                If String.IsNullOrEmpty(att.FileName) Then Continue For
-                Dim part As MimePart = CType(body.Attachments.Add(att.FileName, ContentType.Parse(att.ContentType)), MimePart)
-                part.ContentTransferEncoding = CType([Enum].Parse(GetType(ContentEncoding), att.ContentTransferEncoding, True), ContentEncoding)
-                part.ContentDescription = att.ContentDescription
-            Next
-        End If
+        For Each att As Attachment In mail.Attachments
+            If String.IsNullOrEmpty(att.FileName) Then Continue For
+            Dim part As MimePart = CType(body.Attachments.Add(att.FileName, ContentType.Parse(att.ContentType)), MimePart)
+            part.ContentTransferEncoding = CType([Enum].Parse(GetType(ContentEncoding), att.ContentTransferEncoding, True), ContentEncoding)
+            part.ContentDescription = att.ContentDescription
+        Next
         msg.Body = body.ToMessageBody()
 
         Try
