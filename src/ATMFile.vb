@@ -79,10 +79,9 @@ Public Class ATMFile
     End Sub
 
     Private Sub btnSaveData_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveData.Click
-        ' An empty list is never written, so the saved file keeps its previous entries.
+        ' An empty list is saved too, after the notice, so deleted entries stay deleted.
         If lstATMFile.Items.Count = 0 Then
             MessageBox.Show("添付ファイルのデータがありません。", "MyMailSecretary")
-            Exit Sub
         End If
 
 

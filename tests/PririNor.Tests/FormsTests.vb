@@ -48,6 +48,13 @@ Public Class FormsTests
 
         Assert.Equal({"/tmp/a.txt", "/tmp/c.txt"}, File.ReadAllLines(ATMLIST))
         Assert.True(frm.IsDisposed)
+
+        'Deleting every entry saves an empty list, after the notice
+        frm = New ATMFile
+        frm.Show()
+        frm.lstATMFile.Items.Clear()
+        Assert.Equal(1, ClosingMessageBoxes(AddressOf frm.btnSaveData.PerformClick))
+        Assert.Empty(File.ReadAllLines(ATMLIST))
     End Sub
 
     <Fact>
