@@ -123,10 +123,9 @@ Module mSMTP
                 'SMTP送信
                 result = Main.Smtp1.SendMail(clsMail)
                 Main.Smtp1.Quit()
-
-                Exit Sub
             End If
 
+            Exit Sub
         End If
         '処理を行うメールを設定し本文とATTACHMENTを取得
         result = Main.Pop31.RetrieveMail(CShort(MCC), clsMail)

@@ -123,6 +123,11 @@ Public Class MailCheckTests
         Assert.Contains("memo text", Named(mails, "指定されたメール本文です。").TextBody)
         Assert.Contains("依頼された番号", Named(mails, "メールをチェックしました。").TextBody)
         Assert.Contains("添付ファイルがあるメール", Named(mails, "処理できませんでした。").TextBody)
+
+        'Out of range with SMTP down: one message, and the mail is not retrieved
+        myMailSMTP = "no-such-host.invalid"
+        Send("MGET:9")
+        Assert.Equal(1, ClosingMessageBoxes(AddressOf Check))
     End Sub
 
     <Fact>
