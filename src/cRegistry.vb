@@ -68,16 +68,17 @@ Public Class cRegistry
 
     '該当キーの削除
     Public Sub DelSAMPLE()
+        Dim regName As RegistryKey = Registry.CurrentUser
         Try
-            Dim regName As RegistryKey = Registry.CurrentUser
             ' Writable access is required for DeleteValue.
             regName = regName.OpenSubKey(cFolder, True)
 
             regName.DeleteValue(RegKoumoku)
 
-            regName.Close()
         Catch ex As Exception
             MessageBox.Show("失敗")
+        Finally
+            If regName IsNot Nothing Then regName.Close()
         End Try
 
     End Sub
