@@ -60,7 +60,7 @@ Public Class Main
 
         For i As Integer = 1 To Pop31.MailCount
             Dim clsMail As New MailLib.Mail
-            Pop31.RetrieveMail(CShort(i), clsMail)
+            Pop31.RetrieveMail(i, clsMail)
             mails.Add(clsMail)
             If GetCommand(clsMail.Subject) = Nothing Then
                 list = list & i & ":" & clsMail.Subject & " " & clsMail.From & Environment.NewLine
@@ -102,7 +102,7 @@ Public Class Main
                         SaveAttachments(mFrom, mails(i - 1))
                 End Select
             End If
-            Pop31.DeleteMail(CShort(i))
+            Pop31.DeleteMail(i)
         Next
 
         Pop31.Quit()

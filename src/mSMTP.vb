@@ -83,7 +83,7 @@ Module mSMTP
             End With
 
             'SMTP送信
-            result = CShort(Main.Smtp1.SendMail(clsMail))
+            result = Main.Smtp1.SendMail(clsMail)
             Main.Smtp1.Quit()
         End If
 
@@ -151,7 +151,7 @@ Module mSMTP
                     clsMail.Subject = "指定されたメール本文です。"
 
                     'SMTP送信
-                    result = CShort(Main.Smtp1.SendMail(clsMail))
+                    result = Main.Smtp1.SendMail(clsMail)
                     Main.Smtp1.Quit()
                 End If
             Case Else   'ATTACHMENTがある場合
@@ -219,7 +219,7 @@ Module mSMTP
                 .Attachments.Add(clsAttach)
             End With
 
-            result = CShort(Main.Smtp1.SendMail(clsMail))
+            result = Main.Smtp1.SendMail(clsMail)
             Main.Smtp1.Quit()
         End If
     End Sub
@@ -265,7 +265,7 @@ Module mSMTP
                 .Attachments.Add(clsAttach)
             End With
 
-            result = CShort(Main.Smtp1.SendMail(clsMail))
+            result = Main.Smtp1.SendMail(clsMail)
             Main.Smtp1.Quit()
         End If
     End Sub
@@ -383,7 +383,7 @@ Module mSMTP
             End With
 
             'SMTP送信
-            result = CShort(Main.Smtp1.SendMail(clsMail))
+            result = Main.Smtp1.SendMail(clsMail)
 
             '送信元に送信完了通知
             clsMail.Body = "QUATETO にメール送信しました。QUATETO Webメールにて確認してください。" & Environment.NewLine & _
@@ -396,7 +396,7 @@ Module mSMTP
 
 
             clsMail.Subject = "Quateto WebMailにアップロードしました。"
-            result = CShort(Main.Smtp1.SendMail(clsMail))
+            result = Main.Smtp1.SendMail(clsMail)
             Trace.WriteLine("2:" & mFrom)
             Main.Smtp1.Quit()
 
@@ -416,7 +416,7 @@ Module mSMTP
 
         End With
 
-        setSMTP = CShort(Main.Smtp1.Connect())
+        setSMTP = Main.Smtp1.Connect()
 
     End Function
     '完了だい
