@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On
 
 Imports System.Diagnostics
-Imports System.Runtime.InteropServices
 
 
 Module mSMTP
@@ -11,7 +10,6 @@ Module mSMTP
         Dim clsMail As New MailLib.Mail
         Dim mTo As New List(Of String)
         Dim result As Short
-        Dim msg As String
 
         GetUserName()
 
@@ -92,10 +90,8 @@ Module mSMTP
     Public Sub send_MGET(ByVal mFrom As String, ByVal req As String, ByVal mCount As Integer, ByVal mNumber As Integer)
 
         Dim clsMail As New MailLib.Mail
-        Dim clsAttach As MailLib.Attachment
         Dim MCC As Integer
         Dim MIndex As Integer
-        Dim aCount As Integer
         Dim ATCount As Integer
         Dim result As Short
         Dim mTo As New List(Of String)
@@ -162,7 +158,6 @@ Module mSMTP
     'CHEKB
     Public Sub send_CHKB(ByVal mFrom As String, ByVal MSG As String)
         Dim clsMail As New MailLib.Mail
-        Dim clsAttach As New MailLib.Attachment
         Dim mTo As New List(Of String)
         Dim result As Short
 
@@ -274,7 +269,6 @@ Module mSMTP
         Dim clsMail As New MailLib.Mail
         Dim mTo As New List(Of String)
         Dim result As Short
-        Dim msg As String
 
         GetUserName()
 
@@ -405,13 +399,9 @@ Module mSMTP
     End Sub
     'SMTP サーバー設定
     Private Function setSMTP() As Short
-        Dim str As String
-        Dim result As Short
-
-        str = myMailAddress.Substring(myMailAddress.IndexOf("@") + 1)
         With Main.Smtp1
             .RemoteHost = myMailSMTP
-            .DomainAddress = str
+            .DomainAddress = myMailAddress.Substring(myMailAddress.IndexOf("@") + 1)
             .FromName = UserName
 
         End With
