@@ -44,9 +44,9 @@ Module mSMTP
         '要求された数値を取り出す
         'req  'FILE#****:#  = FILE#****:#
         Dim FCC As Integer
-        Dim FCount As Integer
-        FCount = req.IndexOf(":")
-        FCC = CInt(req.Substring(FCount + 1))
+        Dim FIndex As Integer
+        FIndex = req.IndexOf(":")
+        FCC = CInt(req.Substring(FIndex + 1))
         GetUserName()
 
         result = setSMTP()
@@ -339,9 +339,9 @@ Module mSMTP
         '要求された数値を取り出す
         'req  'FILE#****:#  = FILE#****:#
         Dim FCC As Integer
-        Dim FCount As Integer
-        FCount = req.IndexOf(":")
-        FCC = CInt(req.Substring(FCount + 1))
+        Dim FIndex As Integer
+        FIndex = req.IndexOf(":")
+        FCC = CInt(req.Substring(FIndex + 1))
 
         GetUserName()
 
