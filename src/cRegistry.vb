@@ -14,10 +14,10 @@ Public Class cRegistry
     End Sub
 
     '引数ありコンストラクター
-    Public Sub New(ByVal I As String, ByVal J As Byte)
-        cKoumoku = I
+    Public Sub New(ByVal koumoku As String, ByVal data As Byte)
+        cKoumoku = koumoku
         ' The Byte is kept as text, e.g. 5 becomes "5".
-        cData = J
+        cData = data
     End Sub
 
     '項目プロパティ
