@@ -7,7 +7,7 @@ Public Class SetPCMail
     ''' <summary>
     ''' The designer disables the account and password boxes, so only SMTP is editable here.
     ''' </summary>
-    Private Sub SetMailInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SetPCMail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Set_ControlBox(Me, False, False, False)
 
