@@ -53,11 +53,11 @@ Public Class ATMFile
             sFname = OpenFileDialog1.FileName
         End If
         If Not sFname Is Nothing Then
-            Dim fi As Object, bytecount As Long
+            Dim fi As FileInfo, bytecount As Long
 
-            fi = New System.IO.FileInfo(sFname)
+            fi = New FileInfo(sFname)
             ' Files of exactly 819200 bytes are still accepted; only larger ones are refused.
-            bytecount = fi.length
+            bytecount = fi.Length
 
             '800 * 1024= 819200
             If bytecount > 819200 Then
